@@ -268,6 +268,34 @@ Module Module_Options
     Next
   End Sub
 
+#Region " OPTIONS LINES "
+
+  ' The comment marker: it and all after it on a line are not read. Not ";", which DecodeColor
+  ' accepts inside a colour (128;64;32).
+  Friend Const CommentMarker As String = "#"
+
+  '        ----------------------------------------------------------------------------------------------        RemoveComments
+  Friend Function RemoveComments(ByVal s As String) As String
+    Dim i As Integer = s.IndexOf(CommentMarker)
+    If i >= 0 Then s = s.Substring(0, i)
+    Return s
+  End Function
+
+  '        ----------------------------------------------------------------------------------------------        ReplaceMultipleSpacesAndTabAndTrim
+  ''' <summary>
+  ''' Tabs become spaces and runs of spaces one space, then the ends are trimmed, so the fields can
+  ''' be split on single spaces.
+  ''' </summary>
+  Friend Function ReplaceMultipleSpacesAndTabAndTrim(ByVal s As String) As String
+    s = s.Replace(vbTab, " ")
+    Do While s.Contains("  ")
+      s = s.Replace("  ", " ")
+    Loop
+    Return s.Trim
+  End Function
+
+#End Region
+
 #Region " READ & WRITE OPTIONS FILE "
   '        ----------------------------------------------------------------------------------------------        ReadOptionsFile
   Friend Sub ReadOptionsFile()
@@ -286,6 +314,36 @@ Module Module_Options
 
     ' Decoding reads the editor lines, so it must follow loading the text.
     DecodeOptions()
+    Form2.GroupBox1.Text = IO.Path.GetFileName(OptionsFilePathAndName)
+  End Sub
+
+  '        ----------------------------------------------------------------------------------------------        SelectOptionsFile
+  Friend Sub SelectOptionsFile()
+    Dim o As New OpenFileDialog
+    o.InitialDirectory = IO.Path.GetDirectoryName(OptionsFilePathAndName)
+    If Not IO.Directory.Exists(o.InitialDirectory) Then o.InitialDirectory = Application.StartupPath()
+    o.Filter = "Options file (*.txt)|*.txt|All files (*.*)|*.*"
+
+    If o.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+    OptionsFilePathAndName = o.FileName
+
+    ReadOptionsFile()
+    ' The new axes may take other columns, so the data is read again for them.
+    ReadDataFile(True)
+    SetXaxisTimeUnit()
+  End Sub
+
+  '        ----------------------------------------------------------------------------------------------        SaveOptionsFile
+  Friend Sub SaveOptionsFile()
+    Dim s As New SaveFileDialog
+    s.InitialDirectory = IO.Path.GetDirectoryName(OptionsFilePathAndName)
+    s.FileName = IO.Path.GetFileName(OptionsFilePathAndName)
+    s.Filter = "Options file (*.txt)|*.txt|All files (*.*)|*.*"
+
+    If s.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+    ' Later edits go to the new file.
+    OptionsFilePathAndName = s.FileName
+    WriteOptionsFile()
     Form2.GroupBox1.Text = IO.Path.GetFileName(OptionsFilePathAndName)
   End Sub
 
