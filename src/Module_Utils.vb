@@ -116,9 +116,25 @@ Module Module_Utils
     End Select
 
     Using bmp As New Bitmap(c.Width, c.Height)
-      c.DrawToBitmap(bmp, New Rectangle(0, 0, c.Width, c.Height))
+      Using g As Graphics = Graphics.FromImage(bmp)
+        DrawControl(c, g, 0, 0)
+      End Using
       bmp.Save(s.FileName, Format)
     End Using
+  End Sub
+
+  ''' <summary>
+  ''' Mono's DrawToBitmap draws no child controls, so each visible child is drawn over its parent
+  ''' at its place, the back ones first.
+  ''' </summary>
+  Private Sub DrawControl(ByVal c As Control, ByVal g As Graphics, ByVal x As Integer, ByVal y As Integer)
+    Using bmp As New Bitmap(c.Width, c.Height)
+      c.DrawToBitmap(bmp, New Rectangle(0, 0, c.Width, c.Height))
+      g.DrawImage(bmp, x, y)
+    End Using
+    For i = c.Controls.Count - 1 To 0 Step -1
+      If c.Controls(i).Visible Then DrawControl(c.Controls(i), g, x + c.Controls(i).Left, y + c.Controls(i).Top)
+    Next
   End Sub
 
 #End Region

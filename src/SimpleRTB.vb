@@ -11,6 +11,8 @@ Public Class SimpleRTB
     Private LastText As String = ""
     Private Recording As Boolean = True
     Private SavedFirstLine As Integer
+    Private Zoom As Single = 1
+    Private BaseFont As Font
 
 #Region " Text and Undo "
     ''' <summary>
@@ -126,6 +128,30 @@ Public Class SimpleRTB
         ScrollToCaret()
         SelectionStart = GetFirstCharIndexFromLine(Line)
         ScrollToCaret()
+    End Sub
+
+    ''' <summary>
+    ''' The zoom scales the font, which Mono's RichTextBox does not do for its own ZoomFactor.
+    ''' </summary>
+    Public Shadows Property ZoomFactor As Single
+        Get
+            Return Zoom
+        End Get
+        Set(ByVal value As Single)
+            If BaseFont Is Nothing Then BaseFont = Font
+            Zoom = value
+            Font = New Font(BaseFont.FontFamily, BaseFont.Size * Zoom, BaseFont.Style)
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Ctrl + wheel zooms by 10% a notch, between 50% and 400%, before MouseWheel is raised.
+    ''' </summary>
+    Protected Overrides Sub OnMouseWheel(ByVal e As MouseEventArgs)
+        If ModifierKeys = Keys.Control Then
+            ZoomFactor = CSng(Math.Max(0.5, Math.Min(4, Math.Round(Zoom + Math.Sign(e.Delta) * 0.1, 1))))
+        End If
+        MyBase.OnMouseWheel(e)
     End Sub
 
     Friend Sub SaveScroll()

@@ -7,6 +7,14 @@ Namespace My
       Me.MainForm = Global.SelteNex.Form1
     End Sub
 
+    ' Under Mono, TextRenderer draws no text in a bordered label such as lbl_TrackInfo, so there
+    ' the text is drawn with GDI+.
+    Protected Shared Shadows ReadOnly Property UseCompatibleTextRendering() As Boolean
+      Get
+        Return Type.GetType("Mono.Runtime") IsNot Nothing
+      End Get
+    End Property
+
   End Class
 
 End Namespace
