@@ -47,10 +47,8 @@ Friend Class GraphPaper
     Dim bmp As New Bitmap(w, h)
     Using g As Graphics = Graphics.FromImage(bmp)
       g.Clear(PB_Graph.BackColor)
-      If Not Form1.FastDrawing Then
-        g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
-        g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
-      End If
+      g.SmoothingMode = If(Form1.FastDrawing, Drawing2D.SmoothingMode.None, Drawing2D.SmoothingMode.AntiAlias)
+      g.TextRenderingHint = If(Form1.FastDrawing, Drawing.Text.TextRenderingHint.SingleBitPerPixel, Drawing.Text.TextRenderingHint.AntiAlias)
       Plot = Rectangle.FromLTRB(NumLeft * ColumnSize + 8, 34, w - NumRight * ColumnSize - 8, h - 26)
       LastLine = Math.Min(NumDataLines, DataRows.GetLength(0)) - 1
       If Axes.Length = 0 OrElse FirstValidLine < 0 OrElse LastLine < FirstValidLine OrElse
