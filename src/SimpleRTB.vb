@@ -19,10 +19,7 @@ Public Class SimpleRTB
     ''' Loads a text as the starting point, so the load itself is no undo step.
     ''' </summary>
     Friend Sub InitWithText(ByVal NewText As String)
-        Recording = False
-        Text = NewText
-        Recording = True
-        LastText = Text
+        SetText(NewText)
         UndoList.Clear()
         RedoList.Clear()
     End Sub
@@ -59,27 +56,29 @@ Public Class SimpleRTB
     End Sub
 
     ''' <summary>
-    ''' Replaces only the part that differs from NewText, so the caret and the scroll stay near the
-    ''' change. E.g. "a1b" to "a22b" replaces "1" with "22".
+    ''' Shows a text in place of the current one, keeping the first visible line, with the caret
+    ''' where the two first differ.
     ''' </summary>
     Private Sub ShowText(ByVal NewText As String)
         Dim OldText As String = Text
-        Dim Prefix As Integer = 0
-        Do While Prefix < OldText.Length AndAlso Prefix < NewText.Length AndAlso OldText(Prefix) = NewText(Prefix)
-            Prefix += 1
+        Dim Caret As Integer = 0
+        Do While Caret < OldText.Length AndAlso Caret < NewText.Length AndAlso OldText(Caret) = NewText(Caret)
+            Caret += 1
         Loop
-        Dim Suffix As Integer = 0
-        Do While Suffix < OldText.Length - Prefix AndAlso Suffix < NewText.Length - Prefix AndAlso
-                OldText(OldText.Length - 1 - Suffix) = NewText(NewText.Length - 1 - Suffix)
-            Suffix += 1
-        Loop
-        ReplaceRange(Prefix, OldText.Length - Prefix - Suffix, NewText.Substring(Prefix, NewText.Length - Prefix - Suffix))
+        Dim FirstLine As Integer = GetFirstVisibleLine()
+        SetText(NewText)
+        SetFirstVisibleLine(FirstLine)
+        SelectionStart = Caret
     End Sub
 
-    Private Sub ReplaceRange(ByVal Start As Integer, ByVal Length As Integer, ByVal NewText As String)
+    ''' <summary>
+    ''' Sets the text without recording it. The selection is emptied first: Mono's RichTextBox
+    ''' throws when the text is set while lines that it leaves out are selected.
+    ''' </summary>
+    Private Sub SetText(ByVal NewText As String)
         Recording = False
-        [Select](Start, Length)
-        SelectedText = NewText
+        [Select](0, 0)
+        Text = NewText
         Recording = True
         LastText = Text
     End Sub
@@ -91,32 +90,45 @@ Public Class SimpleRTB
     ''' selection touches, as one undo step.
     ''' </summary>
     Friend Sub CommentSelectedLines(ByVal Comment As Boolean)
-        Dim FirstLine As Integer = GetLineFromCharIndex(SelectionStart)
-        Dim LastLine As Integer = GetLineFromCharIndex(SelectionStart + Math.Max(SelectionLength - 1, 0))
-        Dim Start As Integer = GetFirstCharIndexFromLine(FirstLine)
-        Dim Finish As Integer = TextLength
-        If LastLine + 1 < Lines.Length Then Finish = GetFirstCharIndexFromLine(LastLine + 1) - 1
-
-        Dim Block() As String = Text.Substring(Start, Finish - Start).Split(ControlChars.Lf)
-        For i = 0 To Block.Length - 1
+        ' The end is found through SelectedText, as Mono's SelectionLength counts each line break twice.
+        Dim FirstLine As Integer = LineOf(SelectionStart)
+        Dim LastLine As Integer = LineOf(SelectionStart + Math.Max(SelectedText.Length - 1, 0))
+        Dim NewLines() As String = Lines
+        For i = FirstLine To LastLine
             If Comment Then
-                Block(i) = CommentMarker & Block(i)
-            ElseIf Block(i).StartsWith(CommentMarker) Then
-                Block(i) = Block(i).Substring(CommentMarker.Length)
+                NewLines(i) = CommentMarker & NewLines(i)
+            ElseIf NewLines(i).StartsWith(CommentMarker) Then
+                NewLines(i) = NewLines(i).Substring(CommentMarker.Length)
             End If
         Next
 
         UndoList.Add(Text)
         RedoList.Clear()
-        Dim NewBlock As String = String.Join(ControlChars.Lf, Block)
-        ReplaceRange(Start, Finish - Start, NewBlock)
-        [Select](Start, NewBlock.Length)
+        ShowText(String.Join(ControlChars.Lf, NewLines))
+        Dim Start As Integer = StartOf(FirstLine)
+        [Select](Start, StartOf(LastLine) + NewLines(LastLine).Length - Start)
     End Sub
+#End Region
+
+#Region " Lines "
+    ' These are the text's own lines: GetLineFromCharIndex counts the wrapped lines on screen.
+    Private Function LineOf(ByVal Index As Integer) As Integer
+        Return Text.Substring(0, Math.Min(Index, TextLength)).Split(ControlChars.Lf).Length - 1
+    End Function
+
+    Private Function StartOf(ByVal Line As Integer) As Integer
+        Dim AllText As String = Text
+        Dim Start As Integer = 0
+        For i = 1 To Line
+            Start = AllText.IndexOf(ControlChars.Lf, Start) + 1
+        Next
+        Return Start
+    End Function
 #End Region
 
 #Region " Scroll and Zoom "
     Friend Function GetFirstVisibleLine() As Integer
-        Return GetLineFromCharIndex(GetCharIndexFromPosition(New Point(2, 2)))
+        Return LineOf(GetCharIndexFromPosition(New Point(2, 2)))
     End Function
 
     ''' <summary>
@@ -126,7 +138,7 @@ Public Class SimpleRTB
         If Line < 0 OrElse Line >= Lines.Length Then Exit Sub
         SelectionStart = TextLength
         ScrollToCaret()
-        SelectionStart = GetFirstCharIndexFromLine(Line)
+        SelectionStart = StartOf(Line)
         ScrollToCaret()
     End Sub
 
