@@ -129,12 +129,14 @@ Module TestProgram
     ''' </summary>
     Friend Function CountPixels(ByVal Img As Image, ByVal c As Color, Optional ByVal Tolerance As Integer = 40) As Integer
         Dim bmp As New Bitmap(Img)
+        Dim Count As Integer = 0
         For x = 0 To bmp.Width - 1
             For y = 0 To bmp.Height - 1
                 Dim p As Color = bmp.GetPixel(x, y)
-                If Math.Abs(CInt(p.R) - c.R) < Tolerance AndAlso Math.Abs(CInt(p.G) - c.G) < Tolerance AndAlso Math.Abs(CInt(p.B) - c.B) < Tolerance Then CountPixels += 1
+                If Math.Abs(CInt(p.R) - c.R) < Tolerance AndAlso Math.Abs(CInt(p.G) - c.G) < Tolerance AndAlso Math.Abs(CInt(p.B) - c.B) < Tolerance Then Count += 1
             Next
         Next
+        Return Count
     End Function
 
 End Module
