@@ -24,6 +24,8 @@ Friend Class GraphPaper
   Private RangeMin() As Double = {}
   Private RangeMax() As Double = {}
   Private LastLine As Integer = -1
+  Private DrawnRows(,) As Double
+  Private DrawnAxes() As AxisDefinition
 
   Private ReadOnly ScaleFont As New Font("Arial", 7.5!)
   Private ReadOnly GridPen As New Pen(Color.FromArgb(60, Color.Gray))
@@ -55,6 +57,8 @@ Friend Class GraphPaper
          Plot.Width < 10 OrElse Plot.Height < 10 OrElse Not (XaxisIsTime OrElse HasColumn(0)) Then
         LastLine = -1
       Else
+        DrawnRows = DataRows
+        DrawnAxes = Axes
         SmoothData()
         DrawScales(g, NumLeft, w)
         DrawTracks(g)
@@ -218,7 +222,7 @@ Friend Class GraphPaper
   End Sub
 
   Private Function HasColumn(ByVal i As Integer) As Boolean
-    Return Axes(i).Column >= 0 AndAlso Axes(i).Column < Math.Min(DataRows.GetLength(1), DataRowsSmoothed.GetLength(1))
+    Return Axes(i).Column >= 0 AndAlso Axes(i).Column < DataRows.GetLength(1)
   End Function
 
   Private Function XValue(ByVal Line As Integer) As Double
@@ -250,9 +254,8 @@ Friend Class GraphPaper
   Friend Sub PrepareTrackInfo(ByVal x As Integer, ByVal y As Integer)
     SelectedTrack = -1
     TrackInfo = ""
-    ' Data read after the last drawing waits for the next one.
-    If LastLine < 0 OrElse LastLine >= Math.Min(DataRows.GetLength(0), DataRowsSmoothed.GetLength(0)) OrElse
-       RangeMin.Length <> Axes.Length OrElse Not (XaxisIsTime OrElse HasColumn(0)) Then Exit Sub
+    ' Data or axes read after the last drawing wait for the next one.
+    If LastLine < 0 OrElse DrawnRows IsNot DataRows OrElse DrawnAxes IsNot Axes Then Exit Sub
 
     Dim NearestLine As Integer = FirstValidLine
     For Line = FirstValidLine To LastLine
