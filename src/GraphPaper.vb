@@ -258,14 +258,20 @@ Friend Class GraphPaper
     If LastLine < 0 OrElse DrawnRows IsNot DataRows OrElse DrawnAxes IsNot Axes Then Exit Sub
 
     Dim NearestLine As Integer = FirstValidLine
+    Dim Distance As Single = Single.MaxValue
     For Line = FirstValidLine To LastLine
-      If Math.Abs(ToX(XValue(Line)) - x) < Math.Abs(ToX(XValue(NearestLine)) - x) Then NearestLine = Line
+      If Math.Abs(ToX(XValue(Line)) - x) < Distance Then
+        Distance = Math.Abs(ToX(XValue(Line)) - x)
+        NearestLine = Line
+      End If
     Next
 
-    Dim Distance As Single = 6
+    Distance = 6
     For i = 1 To Axes.Length - 1
-      If HasColumn(i) AndAlso Math.Abs(PointOf(NearestLine, i).Y - y) <= Distance Then
-        Distance = Math.Abs(PointOf(NearestLine, i).Y - y)
+      If Not HasColumn(i) Then Continue For
+      Dim d As Single = Math.Abs(PointOf(NearestLine, i).Y - y)
+      If d <= Distance Then
+        Distance = d
         SelectedTrack = i
       End If
     Next

@@ -42,17 +42,21 @@ Public Class SimpleRTB
     End Function
 
     Friend Sub ExecUndo()
-        If UndoList.Count = 0 Then Exit Sub
-        RedoList.Add(Text)
-        ShowText(UndoList(UndoList.Count - 1))
-        UndoList.RemoveAt(UndoList.Count - 1)
+        MoveStep(UndoList, RedoList)
     End Sub
 
     Friend Sub ExecRedo()
-        If RedoList.Count = 0 Then Exit Sub
-        UndoList.Add(Text)
-        ShowText(RedoList(RedoList.Count - 1))
-        RedoList.RemoveAt(RedoList.Count - 1)
+        MoveStep(RedoList, UndoList)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the last text of one list, keeping the current text on the other.
+    ''' </summary>
+    Private Sub MoveStep(ByVal FromList As List(Of String), ByVal ToList As List(Of String))
+        If FromList.Count = 0 Then Exit Sub
+        ToList.Add(Text)
+        ShowText(FromList(FromList.Count - 1))
+        FromList.RemoveAt(FromList.Count - 1)
     End Sub
 
     ''' <summary>
