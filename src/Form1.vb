@@ -115,7 +115,12 @@ Public Class Form1
         ' Errors from Process.Start are ignored, so a missing file or one with no associated
         ' program leaves the click without effect.
         On Error Resume Next
-        Process.Start(DataFilePathAndName)
+        ' Mono's Process.Start runs only programs, so there the desktop's opener gets the file.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            Process.Start("xdg-open", """" & DataFilePathAndName & """")
+        Else
+            Process.Start(DataFilePathAndName)
+        End If
     End Sub
 
     Private Sub BTN_SelectOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_SelectOptions.Click

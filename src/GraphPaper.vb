@@ -24,6 +24,9 @@ Friend Class GraphPaper
   Private RangeMin() As Double = {}
   Private RangeMax() As Double = {}
   Private LastLine As Integer = -1
+  ' The lines from FirstValidLine to LastLine that ReadDataFile read: those it skips for another
+  ' column count hold zeros and are left out of the drawing, the ranges, smoothing and track info.
+  Private ReadLines As New List(Of Integer)
   Private DrawnRows(,) As Double
   Private DrawnAxes() As AxisDefinition
 
@@ -52,8 +55,12 @@ Friend Class GraphPaper
       g.SmoothingMode = If(Form1.FastDrawing, Drawing2D.SmoothingMode.None, Drawing2D.SmoothingMode.AntiAlias)
       g.TextRenderingHint = If(Form1.FastDrawing, Drawing.Text.TextRenderingHint.SingleBitPerPixel, Drawing.Text.TextRenderingHint.AntiAlias)
       Plot = Rectangle.FromLTRB(NumLeft * ColumnSize + 8, 34, w - NumRight * ColumnSize - 8, h - 26)
-      LastLine = Math.Min(NumDataLines, DataRows.GetLength(0)) - 1
-      If Axes.Length = 0 OrElse FirstValidLine < 0 OrElse LastLine < FirstValidLine OrElse
+      LastLine = Math.Min(DataLines.Length, DataRows.GetLength(0)) - 1
+      ReadLines.Clear()
+      For Line = Math.Max(FirstValidLine, 0) To LastLine
+        If DataLines(Line).Split(";"c).Length = NumDataColumns Then ReadLines.Add(Line)
+      Next
+      If Axes.Length = 0 OrElse FirstValidLine < 0 OrElse ReadLines.Count = 0 OrElse
          Plot.Width < 10 OrElse Plot.Height < 10 OrElse Not (XaxisIsTime OrElse HasColumn(0)) Then
         LastLine = -1
       Else
@@ -80,8 +87,8 @@ Friend Class GraphPaper
     For i = 1 To Axes.Length - 1
       If Not HasColumn(i) Then Continue For
       With Axes(i)
-        .OldValue = DataRows(FirstValidLine, .Column)
-        For Line = FirstValidLine To LastLine
+        .OldValue = DataRows(ReadLines(0), .Column)
+        For Each Line In ReadLines
           .OldValue += (DataRows(Line, .Column) - .OldValue) / Math.Max(.Smoothing, 1)
           DataRowsSmoothed(Line, .Column) = .OldValue
         Next
@@ -148,7 +155,7 @@ Friend Class GraphPaper
       ElseIf HasColumn(i) Then
         DataMin = Double.MaxValue
         DataMax = Double.MinValue
-        For Line = FirstValidLine To LastLine
+        For Each Line In ReadLines
           DataMin = Math.Min(DataMin, DataRows(Line, .Column))
           DataMax = Math.Max(DataMax, DataRows(Line, .Column))
         Next
@@ -198,7 +205,7 @@ Friend Class GraphPaper
       If Not HasColumn(i) Then Continue For
       Dim Points As New List(Of PointF)
       Dim LastPixel As Integer = Integer.MinValue
-      For Line = FirstValidLine To LastLine
+      For Each Line In ReadLines
         Dim p As PointF = PointOf(Line, i)
         If Form1.FastDrawing Then
           If CInt(p.X) = LastPixel Then Continue For
@@ -257,9 +264,9 @@ Friend Class GraphPaper
     ' Data or axes read after the last drawing wait for the next one.
     If LastLine < 0 OrElse DrawnRows IsNot DataRows OrElse DrawnAxes IsNot Axes Then Exit Sub
 
-    Dim NearestLine As Integer = FirstValidLine
+    Dim NearestLine As Integer = ReadLines(0)
     Dim Distance As Single = Single.MaxValue
-    For Line = FirstValidLine To LastLine
+    For Each Line In ReadLines
       If Math.Abs(ToX(XValue(Line)) - x) < Distance Then
         Distance = Math.Abs(ToX(XValue(Line)) - x)
         NearestLine = Line

@@ -32,6 +32,26 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub J03_EditFileHandsTheFileToTheDesktopOpener()
+        LoadExample()
+        ' A logging xdg-open first on PATH stands for the desktop's opener.
+        Dim Bin As String = IO.Path.Combine(Folder, "bin")
+        Dim Log As String = IO.Path.Combine(Folder, "opened.log")
+        IO.Directory.CreateDirectory(Bin)
+        IO.File.Delete(Log)
+        IO.File.WriteAllText(IO.Path.Combine(Bin, "xdg-open"), "#!/bin/sh" & vbLf & "printf '%s\n' ""$@"" >> '" & Log & "'" & vbLf)
+        Process.Start("chmod", "+x " & IO.Path.Combine(Bin, "xdg-open")).WaitForExit()
+        Dim OldPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", Bin & ":" & OldPath)
+        DataFilePathAndName = IO.Path.Combine(Folder, "my data.txt")
+        IO.File.Copy(DataFile, DataFilePathAndName, True)
+        MainForm.BTN_EditFile.PerformClick()
+        Environment.SetEnvironmentVariable("PATH", OldPath)
+        Pump(500)
+        Assert.Equal({DataFilePathAndName}, IO.File.ReadAllLines(Log))
+    End Sub
+
+    <Fact>
     Public Sub J04_SelectAxisOptionsLoadsDecodesAndRedraws()
         LoadExample()
         Dim Other As String = IO.Path.Combine(Folder, "purple.txt")
@@ -240,6 +260,15 @@ Public Class JobTests
         Next
         Assert.Equal(43, NumDataLines)
         Assert.Equal(41 * 60, DataRows(42, 0))
+        ' A blank line and one still being written are left out of the graph, not drawn as zeros.
+        Dim Red As Integer = CountPixels(MainForm.pbox_Graph.Image, Color.Red)
+        IO.File.AppendAllText(DataFile, vbLf & "2026-12-01 10:42:00;2")
+        IO.File.SetLastWriteTime(DataFile, Now.AddMinutes(2))
+        For i = 1 To 3
+            TestDataFile()
+        Next
+        Assert.Equal(45, NumDataLines)
+        Assert.Equal(Red, CountPixels(MainForm.pbox_Graph.Image, Color.Red))
     End Sub
 
     <Fact>
