@@ -26,7 +26,9 @@ Friend Class GraphPaper
   Private LastLine As Integer = -1
   ' The lines from FirstValidLine to LastLine that ReadDataFile read: those it skips for another
   ' column count hold zeros and are left out of the drawing, the ranges, smoothing and track info.
+  ' Each read of ReadDataFile makes a new DataLines, so the list is made again only then.
   Private ReadLines As New List(Of Integer)
+  Private ListedLines() As String
   Private DrawnRows(,) As Double
   Private DrawnAxes() As AxisDefinition
 
@@ -56,10 +58,13 @@ Friend Class GraphPaper
       g.TextRenderingHint = If(Form1.FastDrawing, Drawing.Text.TextRenderingHint.SingleBitPerPixel, Drawing.Text.TextRenderingHint.AntiAlias)
       Plot = Rectangle.FromLTRB(NumLeft * ColumnSize + 8, 34, w - NumRight * ColumnSize - 8, h - 26)
       LastLine = Math.Min(DataLines.Length, DataRows.GetLength(0)) - 1
-      ReadLines.Clear()
-      For Line = Math.Max(FirstValidLine, 0) To LastLine
-        If DataLines(Line).Split(";"c).Length = NumDataColumns Then ReadLines.Add(Line)
-      Next
+      If ListedLines IsNot DataLines Then
+        ListedLines = DataLines
+        ReadLines.Clear()
+        For Line = Math.Max(FirstValidLine, 0) To LastLine
+          If DataLines(Line).Split(";"c).Length = NumDataColumns Then ReadLines.Add(Line)
+        Next
+      End If
       If Axes.Length = 0 OrElse FirstValidLine < 0 OrElse ReadLines.Count = 0 OrElse
          Plot.Width < 10 OrElse Plot.Height < 10 OrElse Not (XaxisIsTime OrElse HasColumn(0)) Then
         LastLine = -1
