@@ -9,10 +9,10 @@ Module Module_Options
   ''' <summary>
   ''' Axis 0 is the first X or Y line of the options. Ranges above 86400 s use days, above 3600 s
   ''' hours and above 60 s minutes, so 5000 s gives hours and exactly 3600 s gives minutes.
-  ''' Axes(0).Name is always replaced by the unit name.
+  ''' Axes(0).Name is replaced by the unit name only when the X axis is a time axis.
   ''' </summary>
   Friend Sub SetXaxisTimeUnit()
-    If Axes.Length = 0 Then Exit Sub
+    If Axes.Length = 0 Or Not XaxisIsTime Then Exit Sub
     Dim TotalSeconds As Double = Axes(0).ValueMax - Axes(0).ValueMin
     If TotalSeconds > 86400 Then
       XaxisTimeUnit = 86400
@@ -78,6 +78,10 @@ Module Module_Options
     LeftColumnsCount = 0
 
     ' Axes are rebuilt from scratch, in the order their lines appear.
+    For Each OldAxis As AxisDefinition In Axes
+      OldAxis._Pen.Dispose()
+      OldAxis._Brush.Dispose()
+    Next
     ReDim Axes(-1)
 
 
@@ -310,7 +314,7 @@ Module Module_Options
     EventsAreEnabled = False
     Form2.TextBox1.InitWithText(IO.File.ReadAllText(OptionsFilePathAndName))
     Form2.TextBox1.SetFirstVisibleLine(Form2.Options_FirstVisibleLine)
-    EventsAreEnabled = True
+    EventsAreEnabled = OldEventsAreEnabled
 
     ' Decoding reads the editor lines, so it must follow loading the text.
     DecodeOptions()

@@ -283,6 +283,12 @@ Public Class JobTests
         Assert.Equal(7200, DataRows(13, 0))
         Assert.Equal("Hours", Axes(0).Name)
         Assert.Equal(3600, XaxisTimeUnit)
+        ' An X axis whose name holds no TIME keeps its name.
+        IO.File.WriteAllText(OptionsFile, "X Position 0 auto auto 0 Black" & vbLf & "Y Value 1 0 10 0 Red")
+        ReadOptionsFile()
+        ReadDataFile(True)
+        SetXaxisTimeUnit()
+        Assert.Equal("Position", Axes(0).Name)
     End Sub
 
     <Fact>

@@ -75,7 +75,7 @@ Public Class RuleTests
         Dim x As Integer = Enumerable.Range(0, bmp.Width).First(Function(i) Enumerable.Range(40, bmp.Height - 70).Any(Function(j) bmp.GetPixel(i, j).R > 200 And bmp.GetPixel(i, j).G < 90))
         Dim y As Integer = Enumerable.Range(40, bmp.Height - 70).First(Function(j) bmp.GetPixel(x, j).R > 200 And bmp.GetPixel(x, j).G < 90)
         GraphPaper1.PrepareTrackInfo(x, y)
-        Assert.Equal("Value = 1   Seconds = -3", GraphPaper1.TrackInfo)
+        Assert.Equal("Value = 1   Position = -3", GraphPaper1.TrackInfo)
         ' With no axes the graph is drawn empty.
         IO.File.WriteAllText(OptionsFile, "")
         ReadOptionsFile()
