@@ -118,11 +118,11 @@ Friend Class GraphPaper
     Dim Far As New StringFormat With {.Alignment = StringAlignment.Far, .LineAlignment = StringAlignment.Center}
     Dim Center As New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Far}
 
-    ' X axis: a time axis is labelled in XaxisTimeUnit units, e.g. 7200 s as 2 Hours.
-    Dim Unit As Double = If(XaxisIsTime, XaxisTimeUnit, 1)
+    ' X axis: a time axis is labelled in XaxisTimeUnit units, e.g. 7200 s as 2 Hours. Any other
+    ' X axis keeps the unit of 1 that DecodeOptions sets.
     Dim XStep As Double = If(XaxisIsTime, 0, Axes(0).Stp)
-    For Each v In Ticks(RangeMin(0) / Unit, RangeMax(0) / Unit, XStep)
-      Dim x As Single = ToX(v * Unit)
+    For Each v In Ticks(RangeMin(0) / XaxisTimeUnit, RangeMax(0) / XaxisTimeUnit, XStep)
+      Dim x As Single = ToX(v * XaxisTimeUnit)
       g.DrawLine(GridPen, x, Plot.Top, x, Plot.Bottom)
       g.DrawString(FormatValue(v), ScaleFont, Brushes.DimGray, x, Plot.Bottom + 13, Center)
     Next
@@ -272,8 +272,9 @@ Friend Class GraphPaper
     Dim NearestLine As Integer = ReadLines(0)
     Dim Distance As Single = Single.MaxValue
     For Each Line In ReadLines
-      If Math.Abs(ToX(XValue(Line)) - x) < Distance Then
-        Distance = Math.Abs(ToX(XValue(Line)) - x)
+      Dim d As Single = Math.Abs(ToX(XValue(Line)) - x)
+      If d < Distance Then
+        Distance = d
         NearestLine = Line
       End If
     Next
@@ -289,10 +290,9 @@ Friend Class GraphPaper
     Next
     If SelectedTrack < 0 Then Exit Sub
 
-    Dim Unit As Double = If(XaxisIsTime, XaxisTimeUnit, 1)
     With Axes(SelectedTrack)
       TrackInfo = .Name & " = " & FormatValue(DataRowsSmoothed(NearestLine, .Column)) &
-                  "   " & Axes(0).Name & " = " & FormatValue(XValue(NearestLine) / Unit)
+                  "   " & Axes(0).Name & " = " & FormatValue(XValue(NearestLine) / XaxisTimeUnit)
     End With
   End Sub
 
