@@ -4,7 +4,7 @@
 Public Class JobTests
 
     <Fact>
-    Public Sub J01_StartBringsBackTheLastFilesAndSettings()
+    Public Sub StartBringsBackTheLastFilesAndSettings()
         CopyExamples()
         StartProgram("TrackBar3=4", "GraphType=2", "FastDrawing=-1")
         Assert.StartsWith("SelteNex", MainForm.Text)
@@ -21,7 +21,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J02_SelectFileGraphsTheChosenFile()
+    Public Sub SelectFileGraphsTheChosenFile()
         LoadExample()
         Dim Other As String = IO.Path.Combine(Folder, "other.txt")
         IO.File.WriteAllLines(Other, IO.File.ReadAllLines(DataFile).Take(11))
@@ -32,7 +32,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J03_EditFileHandsTheFileToTheDesktopOpener()
+    Public Sub EditFileHandsTheFileToTheDesktopOpener()
         LoadExample()
         ' A logging xdg-open first on PATH stands for the desktop's opener.
         Dim Bin As String = IO.Path.Combine(Folder, "bin")
@@ -52,7 +52,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J04_SelectAxisOptionsLoadsDecodesAndRedraws()
+    Public Sub SelectAxisOptionsLoadsDecodesAndRedraws()
         LoadExample()
         Dim Other As String = IO.Path.Combine(Folder, "purple.txt")
         IO.File.WriteAllText(Other, "X Time 0 auto auto 0 Black" & vbLf & "Y Temp 1 10 35 5 Purple" & vbLf & "LEFTCOLUMNSCOUNT 1")
@@ -66,7 +66,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J05_EditAxisOptionsTogglesTheEditorAndEveryEditRedraws()
+    Public Sub EditAxisOptionsTogglesTheEditorAndEveryEditRedraws()
         LoadExample()
         If EditorForm.Visible Then MainForm.BTN_EditOptions.PerformClick()
         Assert.False(EditorForm.Visible Or Form2_IsVisible)
@@ -83,7 +83,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J06_SaveOptionsAsWritesTheTextAndLaterEditsGoThere()
+    Public Sub SaveOptionsAsWritesTheTextAndLaterEditsGoThere()
         LoadExample()
         Dim Saved As String = IO.Path.Combine(Folder, "saved.txt")
         IO.File.Delete(Saved)
@@ -97,7 +97,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J07_CommentedLinesStopCountingAsOptions()
+    Public Sub CommentedLinesStopCountingAsOptions()
         LoadExample()
         Dim t As SimpleRTB = EditorForm.TextBox1
         Dim Original As String = t.Text
@@ -113,7 +113,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J08_UndoAndRedoStepThroughTheEditsInOrder()
+    Public Sub UndoAndRedoStepThroughTheEditsInOrder()
         LoadExample()
         Dim t As SimpleRTB = EditorForm.TextBox1
         Dim Original As String = t.Text
@@ -139,7 +139,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J09_HelpShowsTheOptionsSyntax()
+    Public Sub HelpShowsTheOptionsSyntax()
         LoadExample()
         Press(EditorForm.chk_Help)
         Dim Help As FormOptionsHelp = SelteNex.My.MyProject.Forms.FormOptionsHelp
@@ -150,7 +150,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J10_EditorZoomIsAppliedAndKeptAcrossRuns()
+    Public Sub EditorZoomIsAppliedAndKeptAcrossRuns()
         LoadExample()
         ZoomFactor_Form2 = 1
         EditorForm.SetZoom()
@@ -164,7 +164,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J11_ChangeGraphTypeCyclesThreeDrawings()
+    Public Sub ChangeGraphTypeCyclesThreeDrawings()
         LoadExample()
         Dim Counts As New List(Of Integer)
         For i = 0 To 3
@@ -179,7 +179,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J12_FastDrawingTogglesAPlainerDrawing()
+    Public Sub FastDrawingTogglesAPlainerDrawing()
         LoadExample()
         Dim Smooth As Integer = CountPixels(MainForm.pbox_Graph.Image, Color.Green, 1)
         MainForm.BTN_FastDrawing.PerformClick()
@@ -192,7 +192,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J13_VisibleAreaShowsTheLastPartOfTheFile()
+    Public Sub VisibleAreaShowsTheLastPartOfTheFile()
         LoadExample()
         Assert.True(MainForm.TrackBar1.Visible)
         MainForm.TrackBar1.Value = 500
@@ -201,7 +201,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J14_SmoothingTrackbarsSmoothTheirOwnSide()
+    Public Sub SmoothingTrackbarsSmoothTheirOwnSide()
         LoadExample()
         Dim Last As Integer = NumDataLines - 1
         MainForm.TrackBar2.Value = 8
@@ -213,7 +213,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J15_TrackInfoNamesTheTrackUnderTheCursor()
+    Public Sub TrackInfoNamesTheTrackUnderTheCursor()
         LoadExample()
         Dim bmp As New Bitmap(MainForm.pbox_Graph.Image)
         Dim x As Integer = bmp.Width \ 2
@@ -234,7 +234,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J16_SaveImageWritesTheGraphBox()
+    Public Sub SaveImageWritesTheGraphBox()
         LoadExample()
         Dim Saved As String = IO.Path.Combine(Folder, "graph.bmp")
         IO.File.Delete(Saved)
@@ -248,7 +248,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J17_ADataFileChangedOnDiskIsReloaded()
+    Public Sub ADataFileChangedOnDiskIsReloaded()
         LoadExample()
         For i = 1 To 3
             TestDataFile()
@@ -272,7 +272,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J18_TimeAxisCountsSecondsAndLabelsBySpan()
+    Public Sub TimeAxisCountsSecondsAndLabelsBySpan()
         LoadExample()
         Dim Start As New Date(2026, 12, 1, 10, 0, 0)
         IO.File.WriteAllLines(DataFile, {"Time;T;P;H"}.Concat(
@@ -292,7 +292,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J19_SettingsAreSavedAtCloseAndWhenTheEditorMoves()
+    Public Sub SettingsAreSavedAtCloseAndWhenTheEditorMoves()
         LoadExample()
         MainForm.TrackBar1.Value = 600
         MainForm.TrackBar2.Value = 5
