@@ -112,15 +112,15 @@ Public Class Form2
 
 
     ''' <summary>
-    ''' Bound to Click: with AutoCheck off these checkboxes act as push buttons.
+    ''' With AutoCheck off, these checkboxes act as push buttons.
     ''' </summary>
-    Private Sub chk_Load_CheckedChanged(sender As Object, e As EventArgs) Handles chk_Load.Click
+    Private Sub chk_Load_Click(sender As Object, e As EventArgs) Handles chk_Load.Click
         SelectOptionsFile()
         GraphPaper1.UpdateGraph()
         TextBox1.Focus()
     End Sub
 
-    Private Sub chk_Save_CheckedChanged(sender As Object, e As EventArgs) Handles chk_Save.Click
+    Private Sub chk_Save_Click(sender As Object, e As EventArgs) Handles chk_Save.Click
         SaveOptionsFile()
         TextBox1.Focus()
     End Sub
