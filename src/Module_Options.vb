@@ -134,10 +134,8 @@ Module Module_Options
           .Stp = Val(Fields(5))                    ' 6. Step    Step of axis
           ._Color = DecodeColor(Fields(6))       ' 7. Color    list of numeric values of color or name of color (es. 128,64,32  or RED or PURPLE etc..) 
 
-          ' This reads back the element just filled, which works because With on an array element
-          ' writes in place.
-          ._Pen = New Pen(Axes(Axes.Length - 1)._Color)
-          ._Brush = New SolidBrush(Axes(Axes.Length - 1)._Color)
+          ._Pen = New Pen(._Color)
+          ._Brush = New SolidBrush(._Color)
         End With
       End If
 
@@ -169,11 +167,9 @@ Module Module_Options
     '  Tables of named colors http://www.w3schools.com/html/html_colornames.asp
     '
 
-    Dim Color As Color = Color.FromArgb(0, 0, 0, 0)
-
     ' An unknown name gives a colour with alpha 0, as does Transparent, so both fall through to
     ' numeric parsing.
-    Color = Color.FromName(s)
+    Dim Color As Color = Color.FromName(s)
 
     If Color.A = 0 Then
       'Bisogna convertire ';' in ',' per poterlo usare con Split
@@ -217,7 +213,6 @@ Module Module_Options
     For Each CurLine As String In Lines
       CurLine = RemoveComments(CurLine)
       CurLine = ReplaceMultipleSpacesAndTabAndTrim(CurLine)
-      Dim s1 As String = CurLine.ToUpper
       Dim Fields() As String = CurLine.Split(" "c)
       '
       '   2 fields:   fieldname   fieldvalue    ----------------------------------------
