@@ -237,12 +237,12 @@ Module Module_DataFile
 
     If DataFilePathAndName Is Nothing Then Exit Sub
 
-    Static idata As System.IO.FileInfo = Nothing
-    Dim i As System.IO.FileInfo = My.Computer.FileSystem.GetFileInfo(DataFilePathAndName)
+    Static LastInfo As System.IO.FileInfo = Nothing
+    Dim Info As System.IO.FileInfo = My.Computer.FileSystem.GetFileInfo(DataFilePathAndName)
     ' The first call only records the timestamp and does not reload.
-    If idata Is Nothing Then idata = i
-    If i.LastWriteTime <> idata.LastWriteTime Then
-      idata = i
+    If LastInfo Is Nothing Then LastInfo = Info
+    If Info.LastWriteTime <> LastInfo.LastWriteTime Then
+      LastInfo = Info
       ReadDataFile()
       SetXaxisTimeUnit()
       GraphPaper1.UpdateGraph()
