@@ -27,8 +27,8 @@ Public Class Form1
         Form2.Refresh()
 
         ' Both forms become fully opaque only after their first refresh.
-        Me.Opacity = 1I
-        Form2.Opacity = 1I
+        Me.Opacity = 1
+        Form2.Opacity = 1
 
         ' Every 30 ms the data file is checked, any pending redraw is done and the track label is
         ' moved.

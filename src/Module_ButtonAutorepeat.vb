@@ -7,9 +7,9 @@ Module Module_ButtonAutorepeat
   Private mAction As String = ""
 
   '        ----------------------------------------------------------------------------------------------        AUTO REPEAT START
-  Friend Sub AutorepeatStart(ByVal [Action] As String)
+  Friend Sub AutorepeatStart(ByVal Action As String)
 
-    mAction = [Action]
+    mAction = Action
 
     ExecAction()
 
